@@ -1,0 +1,52 @@
+Partial Class Form1
+    Inherits JK_Bibliotekax_4.Form_Pusta
+
+    Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
+    Friend WithEvents SplitContainer_Srodkowy As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents DGV_Dostawy_KOD As DataGridViewTextBoxColumn
+    Friend WithEvents DGV_Dostawy_Nazwa As DataGridViewTextBoxColumn
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents SplitContainer_Skan_Pozycje As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents DGV_Pozycje As System.Windows.Forms.DataGridView
+    Public WithEvents Button_Zapisz As Button
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents DataGridView_DOK As DataGridView
+    Public WithEvents Button_DoDokumentu As Button
+    Public WithEvents Button_Filtruj_DOK As Button
+    Friend WithEvents TextBox_Filtr_DOK As TextBox
+    Public WithEvents Button_Filtruj_DOK_Kasuj As Button
+    Public WithEvents Button_Kasuj_Pozycje As Button
+    Friend WithEvents SplitContainer_DOK_POZ As SplitContainer
+    Friend WithEvents Panel9 As Panel
+    Public WithEvents Button_Filtruj_DOK_POZ As Button
+    Friend WithEvents TextBox_Filtr_DOK_POZ As TextBox
+    Public WithEvents Button_Filtruj_DOK_POZ_Kasuj As Button
+    Friend WithEvents Label2 As Label
+    Friend WithEvents DataGridView_DOK_POZ As DataGridView
+    Public WithEvents Button_Kasuj_Pozycje_ALL As Button
+    Friend WithEvents DGV_Cechy As DataGridView
+    Friend WithEvents DGV_Cechy_ID As DataGridViewTextBoxColumn
+    Friend WithEvents DGV_Cechy_check As DataGridViewCheckBoxColumn
+    Friend WithEvents DGV_Cechy_Cecha1 As DataGridViewTextBoxColumn
+    Friend WithEvents DGV_Cechy_Cecha2 As DataGridViewTextBoxColumn
+    Friend WithEvents Label3 As Label
+    Public WithEvents Button_Filtruj_Cechy As Button
+    Friend WithEvents TextBox_Filtr_Cechy As TextBox
+    Public WithEvents Button_Filtruj_Cechy_Kasuj As Button
+    Friend WithEvents Panel11 As Panel
+    Public WithEvents Button_Kasuj_Zaznaczone As Button
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents Label4 As Label
+    Public WithEvents Button_WykonajAutomatycznie As Button
+    Friend WithEvents DataGridViewTextBoxColumn1 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheck As DataGridViewCheckBoxColumn
+    Friend WithEvents Column3 As DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As DataGridViewTextBoxColumn
+End Class
