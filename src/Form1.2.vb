@@ -25,7 +25,7 @@ Partial Public Class Form1
         TSL_Status.Text = ""
         TSL_Status.Visible = True
 
-        _Czy_Wersja_Demo = _Czy_Wersja_Demo
+        demo = _Czy_Wersja_Demo
 
         Rejestr_Zapisz("Parametry2", JK_Kr(JK_Kr(Now.ToString & 12345, True), True), False)
 
@@ -64,7 +64,7 @@ Partial Public Class Form1
         SplitContainer_Srodkowy.SplitterDistance = Rejestr_Odczytaj_DopiszJakNieMa("SplitContainer_Srodkowy", SplitContainer_Srodkowy.Width \ 3)
         ' Integer division runs before the multiply, e.g. height 601 -> 601 \ 3 = 200, then 200 *
         ' 2 = 400.
-        SplitContainer_Skan_Pozycje.SplitterDistance = Rejestr_Odczytaj_DopiszJakNieMa("SplitContainer_Skan_Pozycje", SplitContainer_Skan_Pozycje.Height \ 3 * 2)
+        SplitContainer_Skan_Pozycje.SplitterDistance = Rejestr_Odczytaj_DopiszJakNieMa("SplitContainer_Skan_Pozycje", (SplitContainer_Skan_Pozycje.Height \ 3) * 2)
 
         ''''''''''''''''''''''''''''''''''''''''''''''
         ''******* SPRAWDZAMY CZY JEST LOKALIZACJA

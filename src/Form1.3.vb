@@ -360,6 +360,13 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub DataGridView_DOK_POZ_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles DataGridView_DOK_POZ.DataBindingComplete
+        ' Mono binds the rows without raising RowsAdded, so each bound line is checked here.
+        For Each _Row As DataGridViewRow In DataGridView_DOK_POZ.Rows
+            Sprawdz_Dostepnosc(_Row)
+        Next
+    End Sub
+
     Private Sub DataGridView_DOK_POZ_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView_DOK_POZ.SelectionChanged
         ' Selection changes fired while _load is True are ignored.
         If _load = True Then

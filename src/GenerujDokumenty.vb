@@ -44,12 +44,14 @@ Module GenerujDokumenty
 
                         Dim i As Integer = 0
                         ' This finds the grid row whose delivery ID matches this delivery; that
-                        ' row's quantity and labels are used below.
+                        ' row's quantity and labels are used below. A delivery that was not picked
+                        ' is passed over and keeps quantity 0.
                         For i = 0 To Lista_Pozycji.RowCount - 1
                             If Dostawa.TrSIdDost = Lista_Pozycji.Rows(i).Cells("DGV_Pozycje_ID_Dostawy").Value Then
                                 Exit For
                             End If
                         Next
+                        If i = Lista_Pozycji.RowCount Then Continue For
                         Form1.TSL_Status.Text = "      dodaję dostawę: " & Lista_Pozycji.Rows(i).Cells("DGV_Pozycje_Cecha").Value & " ilość: " & Lista_Pozycji.Rows(i).Cells("Column2").Value & " do towaru: " & Lista_Pozycji.Rows(i).Cells("DGV_Pozycje_Kod").Value
                         Form_Status_Dodaj_Opis(Form1.TSL_Status.Text, False)
                         Form1.TS_Lewy.Refresh()

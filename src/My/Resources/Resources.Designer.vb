@@ -74,6 +74,16 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
+        Friend ReadOnly Property KONFIGURACJA_16x16() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("KONFIGURACJA_16x16", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
         Friend ReadOnly Property KONTRAHENCI() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("KONTRAHENCI", resourceCulture)
