@@ -56,6 +56,30 @@ Public Module Srodowisko
         Return _Form
     End Function
 
+    ''' <summary>Selects a row as a click would: it becomes the current row.</summary>
+    Public Sub Wybierz(ByVal _Siatka As DataGridView, ByVal _Wiersz As Integer)
+        Dim _Kolumna As DataGridViewColumn = _Siatka.Columns.Cast(Of DataGridViewColumn).First(Function(k) k.Visible)
+        _Siatka.CurrentCell = _Siatka.Rows(_Wiersz).Cells(_Kolumna.Index)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Raises a control's protected On... method, as the user's key or click would.</summary>
+    Public Sub Zdarzenie(ByVal _Kontrolka As Object, ByVal _Metoda As String, ByVal _Argumenty As EventArgs)
+        _Kontrolka.GetType().GetMethod(_Metoda, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, {_Argumenty.GetType()}, Nothing).Invoke(_Kontrolka, {_Argumenty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The values of a column, row by row, as text.</summary>
+    Public Function Kolumna(ByVal _Siatka As DataGridView, ByVal _Nazwa As String) As String()
+        Return _Siatka.Rows.Cast(Of DataGridViewRow).Select(Function(r) (r.Cells(_Nazwa).Value & "").ToString).ToArray
+    End Function
+
+    ''' <summary>One value of the company database.</summary>
+    Public Function Wartosc(ByVal _Sql As String) As Object
+        Dim _Tabela As DataTable = Tabela_WykonajPolecenie_ExecuteReader(_Sql)
+        Return If(_Tabela.Rows.Count = 0, Nothing, _Tabela.Rows(0)(0))
+    End Function
+
     Public Sub Zamknij()
         JK_RO2WZ_DatyW.My.MyProject.Forms.Form1 = Nothing
         If Form_Status_Formatka IsNot Nothing Then Form_Status_Formatka.Dispose()

@@ -1,19 +1,15 @@
 Public Class TestyStartu
 
     <Fact>
-    Public Sub Start_Listuje_RO_I_Partie()
+    Public Sub Start_Tworzy_Funkcje_I_Pokazuje_RO_Pozycje_I_Partie()
         Przygotuj()
         Dim _Form As Form1 = Uruchom()
-        Console.WriteLine(_Form.Text)
-        For Each r As DataGridViewRow In _Form.DataGridView_DOK.Rows
-            Console.WriteLine(r.Cells("DataGridViewTextBoxColumn2").Value)
-        Next
-        For Each r As DataGridViewRow In _Form.DataGridView_DOK_POZ.Rows
-            Console.WriteLine(r.Cells("DataGridView_DOK_POZ_KOD").Value & " " & r.Cells("DataGridView_DOK_POZ_Brakuje").Value)
-        Next
-        Console.WriteLine("cechy " & _Form.DGV_Cechy.Rows.Count & " sel dok " & _Form.DataGridView_DOK.SelectedRows.Count & " sel poz " & _Form.DataGridView_DOK_POZ.SelectedRows.Count)
-        Console.WriteLine("split " & _Form.SplitContainer_Skan_Pozycje.Height & " " & _Form.SplitContainer_Skan_Pozycje.SplitterDistance & " srodkowy " & _Form.SplitContainer_Srodkowy.Width & " " & _Form.SplitContainer_Srodkowy.SplitterDistance & " form " & _Form.ClientSize.ToString & " reg " & Rejestr_Odczytaj("SplitContainer_Skan_Pozycje"))
-        Assert.Equal(2, _Form.DataGridView_DOK.Rows.Count)
+        Assert.Equal("RO 2 WZ - Daty ważności [ver.1.0.0.0]  wersja demo", _Form.Text)
+        Assert.Equal(4L, Wartosc("SELECT COUNT(*) FROM sys.objects"))
+        Assert.True(Rejestr_Czy_jest("Parametry2"))
+        Assert.Equal({"RO/1/2026", "RO/2/2026"}, Kolumna(_Form.DataGridView_DOK, "DataGridViewTextBoxColumn2"))
+        Assert.Equal({"MLEKO", "SER", "JOGURT"}, Kolumna(_Form.DataGridView_DOK_POZ, "DataGridView_DOK_POZ_KOD"))
+        Assert.Equal({"2027-03-01"}, Kolumna(_Form.DGV_Cechy, "DATA WAŻNOŚCI"))
     End Sub
 
 End Class
