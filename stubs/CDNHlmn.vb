@@ -19,7 +19,7 @@ Namespace CDNHlmn
         Public Function AgregujDokumenty2(ByVal TypZrodla As Integer, ByVal Dokumenty As ADODB.Recordset, ByVal MagazynId As Integer, ByVal TypDocelowy As Integer, ByRef Uwagi As Integer, ByRef Wynik As Integer, ByRef NowyId As Integer) As Integer
             Dim _Polaczenie As DbConnection = _Sesja.Connection
             Using _Transakcja As DbTransaction = _Polaczenie.BeginTransaction()
-                Dim _Numer As DataTable = Baza_Zastepcza.Tabela(_Polaczenie, _Transakcja, "SELECT (SELECT MAX(TrN_TrNID) FROM CDN.TraNag) + 1, COUNT(*) + 1 FROM CDN.TraNag WHERE TrN_TypDokumentu = @p0", TypDocelowy)
+                Dim _Numer As DataTable = Baza_Zastepcza.Tabela(_Polaczenie, _Transakcja, "SELECT (SELECT MAX(TrN_TrNID) FROM CDN.TraNag) + 1 AS Id, COUNT(*) + 1 AS Numer FROM CDN.TraNag WHERE TrN_TypDokumentu = @p0", TypDocelowy)
                 NowyId = _Numer.Rows(0)(0)
                 Dim _Lp As Integer = 0
                 For Each _Zrodlo As DataRow In Dokumenty.Tabela.Rows

@@ -5,7 +5,7 @@ Public Class TestyStartu
         Przygotuj()
         Dim _Form As Form1 = Uruchom()
         Assert.Equal("RO 2 WZ - Daty ważności [ver.1.0.0.0]  wersja demo", _Form.Text)
-        Assert.Equal(4L, Wartosc("SELECT COUNT(*) FROM sys.objects"))
+        Assert.Equal(4L, CLng(Wartosc("SELECT COUNT(*) FROM sys.objects")))
         Assert.True(Rejestr_Czy_jest("Parametry2"))
         Assert.Equal({"RO/1/2026", "RO/2/2026"}, Kolumna(_Form.DataGridView_DOK, "DataGridViewTextBoxColumn2"))
         Assert.Equal({"MLEKO", "SER", "JOGURT"}, Kolumna(_Form.DataGridView_DOK_POZ, "DataGridView_DOK_POZ_KOD"))
