@@ -13,7 +13,7 @@ Public Module Srodowisko
     Public ReadOnly Folder_Optimy As String = Path.Combine(Path.GetTempPath(), "jk_optima_testy")
     ''' <summary>The texts of the messages answered by Odpowiadaj.</summary>
     Public ReadOnly Komunikaty As New List(Of String)
-    Private ReadOnly _Odpowiedzi As New Queue(Of Integer)
+    Private ReadOnly _Czynnosci As New Queue(Of Tuple(Of Func(Of Form, Boolean), Action(Of Form)))
     Private WithEvents _Zegar As New Timer With {.Interval = 50}
 
     Public Sub Bazy_Od_Nowa()
@@ -43,7 +43,8 @@ Public Module Srodowisko
             Rejestr_Zapisz(_Ustawienie(0), _Ustawienie(1))
         Next
         Komunikaty.Clear()
-        _Odpowiedzi.Clear()
+        _Czynnosci.Clear()
+        _Serwer_Baza = "CDN_Firma_Demo"
         JK_OPT_Nieokreslony = Nothing
         JK_OPT_Application = New CDNBase.ApplicationClass
     End Sub
@@ -89,18 +90,26 @@ Public Module Srodowisko
     ''' <summary>Answers the next message windows as a user would: 1 the first button, 2 the second.</summary>
     Public Sub Odpowiadaj(ParamArray _Przyciski() As Integer)
         For Each _Przycisk As Integer In _Przyciski
-            _Odpowiedzi.Enqueue(_Przycisk)
+            Gdy_Otwarte(Function(o) TypeOf o Is Form_Komunikat,
+                        Sub(o)
+                            Dim _Komunikat As Form_Komunikat = o
+                            Komunikaty.Add(_Komunikat.Label_Tekst.Text)
+                            If _Przycisk = 1 Then _Komunikat.Button_1.PerformClick() Else _Komunikat.Button_2.PerformClick()
+                        End Sub)
         Next
+    End Sub
+
+    ''' <summary>Does what a user does in the next window that opens and fits.</summary>
+    Public Sub Gdy_Otwarte(ByVal _Okno As Func(Of Form, Boolean), ByVal _Akcja As Action(Of Form))
+        _Czynnosci.Enqueue(Tuple.Create(_Okno, _Akcja))
         _Zegar.Start()
     End Sub
 
     Private Sub _Zegar_Tick(sender As Object, e As EventArgs) Handles _Zegar.Tick
-        For Each _Okno As Form In Application.OpenForms
-            If TypeOf _Okno Is Form_Komunikat AndAlso _Okno.Visible AndAlso _Odpowiedzi.Count > 0 Then
-                Dim _Komunikat As Form_Komunikat = _Okno
-                Komunikaty.Add(_Komunikat.Label_Tekst.Text)
-                If _Odpowiedzi.Dequeue() = 1 Then _Komunikat.Button_1.PerformClick() Else _Komunikat.Button_2.PerformClick()
-                If _Odpowiedzi.Count = 0 Then _Zegar.Stop()
+        For Each _Okno As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If _Czynnosci.Count > 0 AndAlso _Okno.Visible AndAlso _Czynnosci.Peek().Item1.Invoke(_Okno) Then
+                _Czynnosci.Dequeue().Item2.Invoke(_Okno)
+                If _Czynnosci.Count = 0 Then _Zegar.Stop()
                 Exit For
             End If
         Next
