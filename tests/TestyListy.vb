@@ -52,7 +52,7 @@ Public Class TestyListy
         Assert.False(_Form.DGV_Cechy.Columns("tsd_cecha2_wartosc").Visible)
         Assert.Equal("KOLOR", _Form.DGV_Cechy.Columns("tsd_cecha2_wartosc").HeaderText)
         Assert.True(_Form.DGV_Cechy.Columns("Numer dok.").Visible)
-        Assert.False(_Form.DGV_Cechy.Columns("Numer obcy").Visible = False)
+        Assert.True(_Form.DGV_Cechy.Columns("Numer obcy").Visible)
         ' no stock: an empty list that keeps its columns, also with the batch filter
         Wybierz(_Form.DataGridView_DOK_POZ, 2)
         Assert.Equal(0, _Form.DGV_Cechy.Rows.Count)
