@@ -15,11 +15,16 @@ Public Class TestyZapisu
     End Function
 
     ''' <summary>Behind the HASP check: logs in with the ERP stand-in as JK_CDN_LogowanieAutomatyczne does, then runs Generuj_DOK.</summary>
-    Private Sub Generuj_Za_Logowaniem()
+    Private Sub Generuj_Za_Logowaniem(Optional ByVal _Demo As Boolean = True)
         Environment.CurrentDirectory = Folder_Optimy
         JK_OPT_Application = New CDNBase.ApplicationClass
         JK_OPT_Login = JK_OPT_Application.Login("ADMIN", "", "Firma_Demo")
-        GetType(Form1).Assembly.GetType("JK_RO2WZ_DatyW.GenerujDokumenty").GetMethod("Generuj_DOK", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        _Czy_Wersja_Demo = _Demo
+        Try
+            GetType(Form1).Assembly.GetType("JK_RO2WZ_DatyW.GenerujDokumenty").GetMethod("Generuj_DOK", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        Finally
+            _Czy_Wersja_Demo = True
+        End Try
     End Sub
 
     Private Function Linie_Statusu() As String()
@@ -46,12 +51,7 @@ Public Class TestyZapisu
     <Fact>
     Public Sub WZ_Bierze_Tylko_Wybrana_Dostawe_Towaru_I_Zmniejsza_Stan_Oraz_RO()
         RO2_Z_Dostawami(503)
-        _Czy_Wersja_Demo = False
-        Try
-            Generuj_Za_Logowaniem()
-        Finally
-            _Czy_Wersja_Demo = True
-        End Try
+        Generuj_Za_Logowaniem(False)
         Assert.Contains("Zapisano dokumenty do Optimy: WZ/1/" & Today.Year, Linie_Statusu())
         Assert.Equal("503x3", Dostawy_WZ())
         Assert.Equal(3D, CDec(Wartosc("SELECT TrE_IloscJM FROM CDN.TraElem INNER JOIN CDN.TraNag ON TrE_TrNId = TrN_TrNID WHERE TrN_TypDokumentu = 306")))
@@ -64,12 +64,7 @@ Public Class TestyZapisu
     Public Sub WZ_Ostateczny_Gdy_Bufor_Nie()
         RO2_Z_Dostawami(501)
         Rejestr_Zapisz("Generuj dokumenty do bufora <Tak/Nie>", " nie ")
-        _Czy_Wersja_Demo = False
-        Try
-            Generuj_Za_Logowaniem()
-        Finally
-            _Czy_Wersja_Demo = True
-        End Try
+        Generuj_Za_Logowaniem(False)
         Assert.Equal(0, CInt(Wartosc("SELECT TrN_Bufor FROM CDN.TraNag WHERE TrN_TypDokumentu = 306")))
         Assert.Equal("501x4", Dostawy_WZ())
     End Sub
