@@ -6,7 +6,7 @@ set -e
 cd "$(dirname "$0")"
 pg_lsclusters -h | grep -q online || pg_ctlcluster "$(pg_lsclusters -h | awk 'NR==1{print $1}')" main start
 bash stubs/bazy.sh
-dotnet build JKRO2WZDatyW.sln -v q -nologo >/dev/null
+dotnet build src/JKRO2WZDatyW.vbproj -v q -nologo >/dev/null
 optima="$PWD/.optima"
 mkdir -p "$optima"
 echo "Polaczenie=Data Source=localhost;Initial Catalog=CDN_KNF_Konfiguracja;User ID=optima;Password=optima" > "$optima/konfiguracja.ini"
