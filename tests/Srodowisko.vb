@@ -75,6 +75,17 @@ Public Module Srodowisko
         Return _Siatka.Rows.Cast(Of DataGridViewRow).Select(Function(r) (r.Cells(_Nazwa).Value & "").ToString).ToArray
     End Function
 
+    ''' <summary>The lines the status window shows.</summary>
+    Public Function Linie_Statusu() As String()
+        Return Form_Status_Formatka.LV_Opisy.Items.Cast(Of ListViewItem).Select(Function(p) p.Text).ToArray
+    End Function
+
+    ''' <summary>Checks the batch of the delivery with a click on its check box.</summary>
+    Public Sub Zaznacz_Partie(ByVal _Form As Form1, ByVal _Dostawa As Integer)
+        Dim _Wiersz As Integer = Array.IndexOf(Kolumna(_Form.DGV_Cechy, "Tsd_TrsIdDost"), _Dostawa.ToString)
+        Zdarzenie(_Form.DGV_Cechy, "OnCellClick", New DataGridViewCellEventArgs(1, _Wiersz))
+    End Sub
+
     ''' <summary>One value of the company database.</summary>
     Public Function Wartosc(ByVal _Sql As String) As Object
         Dim _Tabela As DataTable = Tabela_WykonajPolecenie_ExecuteReader(_Sql)

@@ -87,13 +87,12 @@ Public Class TestyOkien
         Assert.True(Form_Status_Formatka.Visible)
         Assert.Equal(1, Form_Status_Bledow)
         Assert.Equal(1, Form_Status_Ostrzerzen)
-        Dim _Linie = Function() Form_Status_Formatka.LV_Opisy.Items.Cast(Of ListViewItem).Select(Function(p) p.Text).ToArray
-        Assert.Equal({"Błąd A", "Ostrzeżenie B", "druga linia", "Sukces C", "Zwykły D"}, _Linie())
+        Assert.Equal({"Błąd A", "Ostrzeżenie B", "druga linia", "Sukces C", "Zwykły D"}, Linie_Statusu())
         Assert.Equal(Color.Red, Form_Status_Formatka.LV_Opisy.Items(0).ForeColor)
         Form_Status_Formatka.RB_Bledy.Checked = True
-        Assert.Equal({"Błąd A"}, _Linie())
+        Assert.Equal({"Błąd A"}, Linie_Statusu())
         Form_Status_Formatka.RB_Ostrzezenia.Checked = True
-        Assert.Equal({"Ostrzeżenie B", "druga linia"}, _Linie())
+        Assert.Equal({"Ostrzeżenie B", "druga linia"}, Linie_Statusu())
         Dim _Log As String = File.ReadAllText(LOG_Plik)
         Assert.Contains(" #ZSukces C" & Environment.NewLine, _Log)
         Assert.DoesNotContain("Zwykły D", _Log)

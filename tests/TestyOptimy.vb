@@ -80,7 +80,7 @@ Public Class TestyOptimy
         Assert.Equal("Rynek 2, Kraków", _Klient.Adres.Dodatkowe)
         Assert.Same(_Klient, JK_OPT_Dodaj_KNT(False, False, "", "", "Bez NIP", "", "", ""))
         Assert.Same(_Klient, JK_OPT_Dodaj_KNT(True, False, "", "1234563218", "Wymuszony", "", "", ""))
-        Dim _Linie As String() = Form_Status_Formatka.LV_Opisy.Items.Cast(Of ListViewItem).Select(Function(p) p.Text).ToArray
+        Dim _Linie As String() = Linie_Statusu()
         Assert.Equal({"Dodano kontrahenta: Nowy Klient , NIP: 1234563218", "Błędny NIP: 1234567890 !", "Akronimem kontrahenta będzie: !NIEOKREŚLONY!",
                       "Błąd dodawania kontrahenta (brak NIP-u): Bez NIP", "Użyję kontrahenta: !NIEOKREŚLONY!", "Użyję kontrahenta: !NIEOKREŚLONY!"}, _Linie)
         Assert.Equal(1L, CLng(Wartosc("SELECT COUNT(*) FROM CDN.Kontrahenci WHERE Knt_Kod IN ('1234563218', '1234567890')")))

@@ -10,8 +10,7 @@ Public Class TestyPozycji
 
     ''' <summary>Checks the batch of the delivery and presses "do WZ".</summary>
     Private Sub Do_WZ(ByVal _Form As Form1, ByVal _Dostawa As Integer)
-        Dim _Wiersz As Integer = Array.IndexOf(Kolumna(_Form.DGV_Cechy, "Tsd_TrsIdDost"), _Dostawa.ToString)
-        Zdarzenie(_Form.DGV_Cechy, "OnCellClick", New DataGridViewCellEventArgs(1, _Wiersz))
+        Zaznacz_Partie(_Form, _Dostawa)
         _Form.Button_DoDokumentu.PerformClick()
     End Sub
 
@@ -29,7 +28,7 @@ Public Class TestyPozycji
         Do_WZ(_Form, 502)
         Assert.Equal(1, _Form.DGV_Pozycje.Rows.Count)
         Assert.Equal(2, Form_Status_Ostrzerzen)
-        Dim _Linie As String() = Form_Status_Formatka.LV_Opisy.Items.Cast(Of ListViewItem).Select(Function(p) p.Text).ToArray
+        Dim _Linie As String() = Linie_Statusu()
         Assert.Contains("MLEKO <=> 2027-01-15 Już skanowano! - Powiela się! - Nie dodam do dokumentu!", _Linie)
         Assert.Contains("MLEKO <=> 2027-03-01 - inna data ważności! - Nie dodam do dokumentu!", _Linie)
         Do_WZ(_Form, 501)

@@ -7,8 +7,7 @@ Public Class TestyZapisu
         Dim _Form As Form1 = Uruchom()
         Wybierz(_Form.DataGridView_DOK, 1)
         For Each _Dostawa As Integer In _Dostawy
-            Dim _Wiersz As Integer = Array.IndexOf(Kolumna(_Form.DGV_Cechy, "Tsd_TrsIdDost"), _Dostawa.ToString)
-            Zdarzenie(_Form.DGV_Cechy, "OnCellClick", New DataGridViewCellEventArgs(1, _Wiersz))
+            Zaznacz_Partie(_Form, _Dostawa)
         Next
         _Form.Button_DoDokumentu.PerformClick()
         Return _Form
@@ -26,10 +25,6 @@ Public Class TestyZapisu
             _Czy_Wersja_Demo = True
         End Try
     End Sub
-
-    Private Function Linie_Statusu() As String()
-        Return Form_Status_Formatka.LV_Opisy.Items.Cast(Of ListViewItem).Select(Function(p) p.Text).ToArray
-    End Function
 
     Private Function Dostawy_WZ() As String
         Return String.Join(";", Tabela_WykonajPolecenie_ExecuteReader("SELECT TrS_TrSIdDost, TrS_Ilosc FROM CDN.TraSElem INNER JOIN CDN.TraElem ON TrS_TrEId = TrE_TrEID INNER JOIN CDN.TraNag ON TrE_TrNId = TrN_TrNID WHERE TrN_TypDokumentu = 306 ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "x" & CInt(r(1))))
