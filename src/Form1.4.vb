@@ -272,6 +272,9 @@ Partial Public Class Form1
                 _Row_Do_Dop = DataGridView_DOK.Rows(_rr)
                 ' Wczytaj_Cechy reads SelectedRows(0) of both grids, so each order is selected and
                 ' messages are pumped before its lines are read.
+                ' Mono keeps the previous row selected, so the selection is cleared first and
+                ' SelectionChanged runs as on .NET.
+                DataGridView_DOK.ClearSelection()
                 _Row_Do_Dop.Selected = True
                 Application.DoEvents()
 
@@ -282,6 +285,7 @@ Partial Public Class Form1
                     For Each _Row_POZ As DataGridViewRow In DataGridView_DOK_POZ.Rows
                         ' Selecting the line and pumping messages comes before DGV_Cechy is read
                         ' for it.
+                        DataGridView_DOK_POZ.ClearSelection()
                         _Row_POZ.Selected = True
                         Application.DoEvents()
 

@@ -78,6 +78,7 @@ Public Class TestyZapisu
     Public Sub Automat_Przeksztalca_Zaznaczone_RO_A_Brak_Dostaw_Blokuje_RO()
         Przygotuj()
         Dim _Form As Form1 = Uruchom()
+        Wybierz(_Form.DataGridView_DOK, 1)
         Dim _Kolumna As Integer = _Form.DataGridView_DOK.Columns("DataGridViewCheck").Index
         Zdarzenie(_Form.DataGridView_DOK, "OnCellContentClick", New DataGridViewCellEventArgs(_Kolumna, 0))
         Zdarzenie(_Form.DataGridView_DOK, "OnCellContentClick", New DataGridViewCellEventArgs(_Kolumna, 1))
