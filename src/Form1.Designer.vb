@@ -237,7 +237,7 @@ Partial Class Form1
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.DataGridView_DOK.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.DataGridView_DOK.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView_DOK.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn1, Me.DataGridViewCheck, Me.Column3, Me.Column1, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn3, Me.DataGridViewTextBoxColumn4})
+        Me.DataGridView_DOK.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewCheck, Me.Column1, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn3, Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn1, Me.Column3})
         Me.DataGridView_DOK.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.DataGridView_DOK.Location = New System.Drawing.Point(3, 21)
         Me.DataGridView_DOK.MultiSelect = False

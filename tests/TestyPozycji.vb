@@ -95,8 +95,14 @@ Public Class TestyPozycji
 
     <Fact>
     Public Sub Pola_Wyboru_RO_Pozycji_I_Partii_Przelaczaja_Sie_Kliknieciem()
-        Dim _Form As Form1 = RO2()
+        Przygotuj()
+        Dim _Form As Form1 = Uruchom()
         Dim _Kolumna As Integer = _Form.DataGridView_DOK.Columns("DataGridViewCheck").Index
+        Dim _Podmiot As Rectangle = _Form.DataGridView_DOK.GetCellDisplayRectangle(_Form.DataGridView_DOK.Columns("DataGridViewTextBoxColumn3").Index, 1, False)
+        Dim _Klik As New MouseEventArgs(MouseButtons.Left, 1, _Podmiot.X + _Podmiot.Width \ 2, _Podmiot.Y + _Podmiot.Height \ 2, 0)
+        Zdarzenie(_Form.DataGridView_DOK, "OnMouseDown", _Klik)
+        Zdarzenie(_Form.DataGridView_DOK, "OnMouseUp", _Klik)
+        Assert.True(_Form.DataGridView_DOK.Columns("DataGridViewCheck").Displayed)
         Zdarzenie(_Form.DataGridView_DOK, "OnCellContentClick", New DataGridViewCellEventArgs(_Kolumna, 1))
         Assert.True(CBool(_Form.DataGridView_DOK.Rows(1).Cells(_Kolumna).Value))
         Zdarzenie(_Form.DataGridView_DOK, "OnCellContentClick", New DataGridViewCellEventArgs(_Kolumna, 1))
