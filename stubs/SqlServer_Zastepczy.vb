@@ -2,9 +2,6 @@
 ' the T-SQL the program sends into PostgreSQL and hand it to Npgsql. It translates what the
 ' program's statements hold, no more. The connection string is SQL Server's own (Data Source,
 ' Initial Catalog, User ID, Password).
-Imports System.Text.RegularExpressions
-Imports Npgsql
-
 Namespace SqlServer_Zastepczy
 
     Public Class Polaczenie_SQL

@@ -1,6 +1,3 @@
-Imports System.Diagnostics
-Imports System.IO
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>

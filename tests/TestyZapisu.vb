@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class TestyZapisu
 
     Private Function RO2_Z_Dostawami(ParamArray _Dostawy() As Integer) As Form1
