@@ -140,6 +140,7 @@ Partial Public Class Form1
                     For p As Integer = 0 To DGV_Pozycje.Rows.Count - 1
                         If w.Split("#")(1) = DGV_Pozycje.Rows(p).Cells("DGV_Pozycje_ID_Dostawy").Value Then
                             _ojoj = True
+                            _i = p
                             Exit For
                         End If
                     Next
@@ -157,6 +158,7 @@ Partial Public Class Form1
 
                                 If _DGVrowPOZ.Cells("DGV_Pozycje_Cecha").Value <> w.Split("#")(0) Then
                                     _istniejejuzcecha = True
+                                    _i = _DGVrowPOZ.Index
                                     Exit For
                                 End If
 
@@ -355,8 +357,10 @@ Partial Public Class Form1
     Private Sub DataGridView_DOK_POZ_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles DataGridView_DOK_POZ.RowsAdded
 
         ' Availability is checked for every document line as the grid binds it, so the short
-        ' marker is set on load.
-        Sprawdz_Dostepnosc(DataGridView_DOK_POZ.Rows(e.RowIndex))
+        ' marker is set on load. One event can cover several rows.
+        For _Wiersz As Integer = e.RowIndex To e.RowIndex + e.RowCount - 1
+            Sprawdz_Dostepnosc(DataGridView_DOK_POZ.Rows(_Wiersz))
+        Next
 
     End Sub
 

@@ -105,11 +105,11 @@ Partial Public Class Form1
                                     Dim _Column_Name As String = DGV_Cechy.Columns(_wsp).DataPropertyName.Trim.ToUpper
 
                                     ' A feature value column takes its header from the matching
-                                    ' code column of the first row. For example,
+                                    ' code column of the first row that has a value. For example,
                                     ' TSD_CECHA1_WARTOSC reads TSD_CECHA1_KOD.
                                     If (InStr(_Column_Name, "Tsd_Cecha".ToUpper) > 0) And (InStr(_Column_Name, "_Wartosc".ToUpper) > 0) Then
                                         _Column_Name = _Column_Name.Replace("_Wartosc".ToUpper, "_Kod".ToUpper)
-                                        DGV_Cechy.Columns(_wsp).HeaderText = DGV_Cechy.Rows(0).Cells(_Column_Name).Value
+                                        DGV_Cechy.Columns(_wsp).HeaderText = DGV_Cechy.Rows(_wsp2).Cells(_Column_Name).Value
                                     End If
 
                                     ' A column is shown only if it has a non-empty value and no

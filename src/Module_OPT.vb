@@ -103,6 +103,7 @@ Public Module Module_OPT
 
         Catch ex As Exception
             ' Errors go to oo(), and the combo may be left partly filled.
+            JK_Progres_Ukryj(_JK_Progres)
             oo()
         End Try
     End Sub
@@ -282,10 +283,9 @@ Public Module Module_OPT
         End Try
     End Sub
     Public Function JK_OPT_Uzyj_KNT_Nieokreslony(_czy_Dodatkowe As Boolean, _Dodatkowe As String, _NIP As String, _Nazwa As String, _KodPocztowy As String, _Miasto As String, _Ulica As String) As Object
-        ' The catch-all customer is fetched once per process, by code '!NIEOKREŚLONY!', and
-        ' cached. Every call then writes NIP, name and address onto that same shared object, so it
-        ' carries the latest caller's data. Wylogowanie does not clear this cache.
-        If IsNothing(JK_OPT_Nieokreslony) Then JK_OPT_Nieokreslony = JK_OPT_Login.CreateSession().CreateObject("CDN.Kontrahenci").Item("Knt_Kod='" & "!NIEOKREŚLONY!" & "'")
+        ' The catch-all customer is read afresh, by code '!NIEOKREŚLONY!', in the current login on
+        ' every call, so nothing of an earlier session, company or caller is carried over.
+        JK_OPT_Nieokreslony = JK_OPT_Login.CreateSession().CreateObject("CDN.Kontrahenci").Item("Knt_Kod='" & "!NIEOKREŚLONY!" & "'")
 
         Dim KNT As Object = System.Type.GetType("CDNHeal.Kontrahent")
         KNT = JK_OPT_Nieokreslony
@@ -298,7 +298,7 @@ Public Module Module_OPT
         KNT.Nazwa2 = Mid(_Nazwa.Trim, 51, 50)
         KNT.Nazwa3 = Mid(_Nazwa.Trim, 101, 50)
         ' Either the additional-address text or street, postcode and city is set, never both.
-        ' Fields not written keep whatever value the object already had.
+        ' Fields not written keep their stored values.
         If _czy_Dodatkowe Then
             KNT.Adres.Dodatkowe = _Dodatkowe.Trim
         Else
@@ -329,7 +329,7 @@ Public Module Module_OPT
             Try
                 Dim Sesja As Object = JK_OPT_Login.CreateSession()
                 Dim _Kontrahenci As Object = Sesja.CreateObject("CDN.Kontrahenci")
-                ' A new customer is always added, with no lookup of an existing customer first.
+                ' The new customer is saved only when no customer has the tax number yet (below).
                 ' Any failure up to and including Save falls back to the catch-all customer.
                 KNT = _Kontrahenci.addNew
                 ' SprawdzNIP returning 0 counts as an invalid number. The unsaved new record is
@@ -339,6 +339,11 @@ Public Module Module_OPT
                     _NipBezNumerow = ""
                     KNT = JK_OPT_Uzyj_KNT_Nieokreslony(_czy_Dodatkowe, _Dodatkowe, _NIP, _Nazwa, _KodPocztowy, _Miasto, _Ulica)
                 Else
+                    ' A customer that already has this valid tax number is used as it is.
+                    Try
+                        Return _Kontrahenci.Item("Knt_NipE='" & _NipBezNumerow & "'")
+                    Catch ex As Exception
+                    End Try
                     KNT.Akronim = _NipBezNumerow
                     KNT.NipE = _NipBezNumerow
                     KNT.Finalny = 0

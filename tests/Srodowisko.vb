@@ -42,7 +42,6 @@ Public Module Srodowisko
         Komunikaty.Clear()
         _Czynnosci.Clear()
         _Serwer_Baza = "CDN_Firma_Demo"
-        JK_OPT_Nieokreslony = Nothing
         JK_OPT_Application = New CDNBase.ApplicationClass
     End Sub
 

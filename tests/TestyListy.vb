@@ -34,6 +34,12 @@ Public Class TestyListy
         Assert.Equal(Color.LightPink, _Form.DataGridView_DOK_POZ.Rows(1).Cells("DataGridView_DOK_POZ_Brakuje").Style.BackColor)
         _Form.Button_Filtruj_DOK_POZ.PerformClick()
         Assert.Equal({"", "Tak", "Tak"}, Kolumna(_Form.DataGridView_DOK_POZ, "DataGridView_DOK_POZ_Brakuje"))
+        ' a binding that adds all lines in one RowsAdded checks each of them
+        For Each _Wiersz As DataGridViewRow In _Form.DataGridView_DOK_POZ.Rows
+            _Wiersz.Cells("DataGridView_DOK_POZ_Brakuje").Value = ""
+        Next
+        Zdarzenie(_Form.DataGridView_DOK_POZ, "OnRowsAdded", New DataGridViewRowsAddedEventArgs(0, 3))
+        Assert.Equal({"", "Tak", "Tak"}, Kolumna(_Form.DataGridView_DOK_POZ, "DataGridView_DOK_POZ_Brakuje"))
     End Sub
 
     <Fact>
@@ -58,8 +64,11 @@ Public Class TestyListy
         Zdarzenie(_Form.TextBox_Filtr_Cechy, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal(0, _Form.DGV_Cechy.Rows.Count)
         Assert.True(_Form.DGV_Cechy.Columns.Contains("Ilość"))
+        ' a feature that only a later batch has takes its header from that batch
+        Tabela_WykonajPolecenie("UPDATE CDN.TraSElemCechy SET TsC_Cecha4_DeAId = 41, TsC_Cecha4_Format = 2, TsC_Cecha4_Kod = 'WAGA', TsC_Cecha4_Wartosc = '1' WHERE TsC_TrSId = 502")
         Wybierz(_Form.DataGridView_DOK, 1)
         Assert.Equal({"2027-01-15", "2027-01-15", "2027-03-01"}, Kolumna(_Form.DGV_Cechy, "DATA WAŻNOŚCI"))
+        Assert.Equal("WAGA", _Form.DGV_Cechy.Columns("tsd_cecha4_wartosc").HeaderText)
     End Sub
 
 End Class

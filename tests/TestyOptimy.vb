@@ -74,16 +74,20 @@ Public Class TestyOptimy
         Dim _Klient As Object = JK_OPT_Dodaj_KNT(False, False, "", "123-456-32 18", "Nowy Klient", "00-001", "Warszawa", "Prosta 1")
         Assert.Equal("1234563218", _Klient.Akronim)
         Assert.Equal("Warszawa", Wartosc("SELECT Knt_Miasto FROM CDN.Kontrahenci WHERE Knt_Kod = '1234563218'"))
+        ' a tax number that a customer already has gives that customer
+        Assert.Equal("SKLEP_LIPA", JK_OPT_Dodaj_KNT(False, False, "", "526-025-02-74", "Sklep", "", "", "").Akronim)
         _Klient = JK_OPT_Dodaj_KNT(False, True, "Rynek 2, Kraków", "1234567890", "Zły NIP", "", "", "")
         Assert.Equal("!NIEOKREŚLONY!", _Klient.Akronim)
         Assert.Equal("Zły NIP", _Klient.Nazwa1)
         Assert.Equal("Rynek 2, Kraków", _Klient.Adres.Dodatkowe)
-        Assert.Same(_Klient, JK_OPT_Dodaj_KNT(False, False, "", "", "Bez NIP", "", "", ""))
-        Assert.Same(_Klient, JK_OPT_Dodaj_KNT(True, False, "", "1234563218", "Wymuszony", "", "", ""))
+        ' the catch-all customer is read afresh each time, without an earlier caller's address
+        _Klient = JK_OPT_Dodaj_KNT(False, False, "", "", "Bez NIP", "", "", "")
+        Assert.Equal("", _Klient.Adres.Dodatkowe)
+        Assert.Equal("!NIEOKREŚLONY!", JK_OPT_Dodaj_KNT(True, False, "", "1234563218", "Wymuszony", "", "", "").Akronim)
         Dim _Linie As String() = Linie_Statusu()
         Assert.Equal({"Dodano kontrahenta: Nowy Klient , NIP: 1234563218", "Błędny NIP: 1234567890 !", "Akronimem kontrahenta będzie: !NIEOKREŚLONY!",
                       "Błąd dodawania kontrahenta (brak NIP-u): Bez NIP", "Użyję kontrahenta: !NIEOKREŚLONY!", "Użyję kontrahenta: !NIEOKREŚLONY!"}, _Linie)
-        Assert.Equal(1L, CLng(Wartosc("SELECT COUNT(*) FROM CDN.Kontrahenci WHERE Knt_Kod IN ('1234563218', '1234567890')")))
+        Assert.Equal(1L, CLng(Wartosc("SELECT COUNT(*) FROM CDN.Kontrahenci WHERE Knt_Kod IN ('1234563218', '1234567890', '5260250274')")))
     End Sub
 
 End Class
