@@ -89,25 +89,25 @@ Partial Public Class Form1
             _Liczba_Dodanych = 0
 
             Dim w As String
-            Dim _IloskPoz As Double
+            Dim _IloscPoz As Double
 
 
             For X As Integer = 0 To POZ.Count - 1
 
                 w = POZ(X)
-                _IloskPoz = 0
+                _IloscPoz = 0
 
                 ' Appending "" turns an empty or null scanned cell into "", which counts as zero
                 ' scanned.
                 If DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_SKAN").Value & "" = "" Then
-                    _IloskPoz = 0
+                    _IloscPoz = 0
                 Else
-                    _IloskPoz = CDbl(DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_SKAN").Value)
+                    _IloscPoz = CDbl(DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_SKAN").Value)
                 End If
 
                 ' Batches are taken in list order only while the scanned quantity is below the
                 ' ordered quantity; the first batch met after that ends the whole loop.
-                If _IloskPoz < DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_Ilosc").Value Then
+                If _IloscPoz < DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_Ilosc").Value Then
 
                     ' Below 200 batches every step is shown and the whole form repainted. Larger
                     ' lists throttle repainting so the loop doesn't slow down.
@@ -132,14 +132,14 @@ Partial Public Class Form1
 
                     End If
 
-                    Dim _ojoj As Boolean
+                    Dim _Juz_Skanowano As Boolean
 
-                    _ojoj = False
+                    _Juz_Skanowano = False
                     ' A delivery id already present in the positions is refused as a duplicate
                     ' scan.
                     For p As Integer = 0 To DGV_Pozycje.Rows.Count - 1
                         If w.Split("#")(1) = DGV_Pozycje.Rows(p).Cells("DGV_Pozycje_ID_Dostawy").Value Then
-                            _ojoj = True
+                            _Juz_Skanowano = True
                             _i = p
                             Exit For
                         End If
@@ -169,11 +169,11 @@ Partial Public Class Form1
 
                     If _istniejejuzcecha = True Then
 
-                        JK_Bibliotekax_4.Form_Status_Dodaj_Opis("#P" & DGV_Pozycje.Rows(_i).Cells("DGV_Pozycje_Kod").Value & " <=> " & w.Split("#")(0).ToString.Trim & " - inna data ważności! - Nie dodam do dokumentu!", False)
+                        JK_Bibliotekax_4.Form_Status_Dodaj_Opis("#P" & DGV_Pozycje.Rows(_i).Cells("DGV_Pozycje_Kod").Value & " <=> " & w.Split("#")(0).Trim & " - inna data ważności! - Nie dodam do dokumentu!", False)
 
                     Else
 
-                        If _ojoj = True Then
+                        If _Juz_Skanowano = True Then
 
                             JK_Bibliotekax_4.Form_Status_Dodaj_Opis("#P" & DGV_Pozycje.Rows(_i).Cells("DGV_Pozycje_Kod").Value & " <=> " & DGV_Pozycje.Rows(_i).Cells("DGV_Pozycje_Cecha").Value.ToString.Trim & " Już skanowano! - Powiela się! - Nie dodam do dokumentu!", False)
                         Else
@@ -191,11 +191,11 @@ Partial Public Class Form1
                             ' The new position's quantity comes from JK_MIN, given the batch
                             ' quantity and the quantity still missing (ordered minus already
                             ' scanned). For example, 10 ordered and 6 scanned leaves 4 missing.
-                            DGV_Pozycje.Rows(_i).Cells("Column2").Value = JK_MIN(w.Split("#")(3), DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_Ilosc").Value - _IloskPoz)
+                            DGV_Pozycje.Rows(_i).Cells("Column2").Value = JK_MIN(w.Split("#")(3), DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_Ilosc").Value - _IloscPoz)
                             ' The scanned total on the document line is raised right away, so the
-                            ' next batch in the loop sees the new value in _IloskPoz and the Exit
+                            ' next batch in the loop sees the new value in _IloscPoz and the Exit
                             ' For below triggers once the line is covered.
-                            DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_SKAN").Value = _IloskPoz + DGV_Pozycje.Rows(_i).Cells("Column2").Value
+                            DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_SKAN").Value = _IloscPoz + DGV_Pozycje.Rows(_i).Cells("Column2").Value
                             DGV_Pozycje.Rows(_i).Cells("DGV_Pozycje_Cecha").Value = w.Split("#")(0)
 
                         End If

@@ -14,7 +14,7 @@ Partial Public Class Form1
             DGV_Cechy.DataSource = Nothing
         Else
 
-            Dim Dodatki As String, TabelaX1 As DataTable, _Rows() As DataRow, Kwerenda As String
+            Dim Dodatki As String, Tabela_Dostaw As DataTable, _Rows() As DataRow, Kwerenda As String
 
 
             ' ISNULL around MIN makes this 0 when the customer has no value of this attribute for
@@ -36,7 +36,7 @@ Partial Public Class Form1
                        "HAVING (SUM(JK_1.Tsd_IloscDostepna) >= " & DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_Ilosc").Value.ToString.Replace(",", ".") & ") ) order by [" & _Lokalizacja &
                        "] "
 
-            TabelaX1 = Tabela_WykonajPolecenie_ExecuteReader(Kwerenda, False, 0)
+            Tabela_Dostaw = Tabela_WykonajPolecenie_ExecuteReader(Kwerenda, False, 0)
 
             ' Tag False with a white background marks a list where one location can cover the
             ' quantity.
@@ -45,7 +45,7 @@ Partial Public Class Form1
             ' No single location covers the quantity, so fall back to every available delivery,
             ' ordered by location and then by quantity. Tag True and a pink background mark this
             ' fallback.
-            If TabelaX1.Rows.Count = 0 Then
+            If Tabela_Dostaw.Rows.Count = 0 Then
 
                 ' ***********************************************************************************
                 ' znajduje pierwszy dostepny
@@ -55,7 +55,7 @@ Partial Public Class Form1
                            "], tsd_numerpelny as [Numer dok.],  tsd_numerobcy as [Numer obcy],  tsd_dataope as [z dnia], tsd_iloscdostepna as [Ilość] " _
                            & " , * FROM dbo.JK_Dostepne_Dostawy_Lokalizacja(" & DataGridView_DOK_POZ.SelectedRows(0).Cells("DataGridView_DOK_POZ_TwrID").Value & "," & _ID_Magazynu & ", 0, " & GenerujDokumenty._Lokalizacja_ID & ") ) as aa1 order by [" & _Lokalizacja & "] , [Ilość] "
 
-                TabelaX1 = Tabela_WykonajPolecenie_ExecuteReader(Kwerenda, False, 0)
+                Tabela_Dostaw = Tabela_WykonajPolecenie_ExecuteReader(Kwerenda, False, 0)
 
                 DGV_Cechy.Tag = True
                 DGV_Cechy.BackgroundColor = Color.LightPink
@@ -64,21 +64,21 @@ Partial Public Class Form1
 
             ' CopyToDataTable throws on an empty row set, which is why the length is checked
             ' first.
-            _Rows = TabelaX1.Select()
+            _Rows = Tabela_Dostaw.Select()
 
             If _Rows.Length > 0 Then
                 DGV_Cechy.DataSource = _Rows.CopyToDataTable()
 
-                Dim _wsp As Integer
+                Dim _Kolumna As Integer
 
-                Dim _wsp1 As Integer
-                Dim _wsp2 As Integer
+                Dim _Ostatnia_Kolumna As Integer
+                Dim _Wiersz As Integer
                 Dim _Show_Columns As Boolean
 
                 ' The loop increments before use, so columns 0 to 2 are never touched. With 10
                 ' columns it processes indices 3 to 9.
-                _wsp = 2
-                _wsp1 = DGV_Cechy.ColumnCount - 1
+                _Kolumna = 2
+                _Ostatnia_Kolumna = DGV_Cechy.ColumnCount - 1
                 _Show_Columns = True
                 ' The grid is hidden and disabled while column visibility changes, and DoEvents
                 ' repaints the form first.
@@ -86,30 +86,30 @@ Partial Public Class Form1
                 DGV_Cechy.Enabled = False
                 Application.DoEvents()
 
-                Do While _wsp < _wsp1
-                    _wsp = _wsp + 1
+                Do While _Kolumna < _Ostatnia_Kolumna
+                    _Kolumna = _Kolumna + 1
                     _Show_Columns = True
 
 
                     ' The raw lokalizacja column skips the scan and keeps _Show_Columns True, so
                     ' it is always hidden.
-                    Select Case DGV_Cechy.Columns(_wsp).DataPropertyName.Trim.ToUpper
+                    Select Case DGV_Cechy.Columns(_Kolumna).DataPropertyName.Trim.ToUpper
                         Case "lokalizacja".ToUpper
                         Case Else
 
                             ' szukam pierwszego niepustego
-                            For _wsp2 = 0 To DGV_Cechy.Rows.Count - 1
+                            For _Wiersz = 0 To DGV_Cechy.Rows.Count - 1
                                 ' Appending "" turns DBNull or Nothing into an empty string before
                                 ' Trim.
-                                If (DGV_Cechy.Rows(_wsp2).Cells(_wsp).Value & "").ToString.Trim <> "" Then
-                                    Dim _Column_Name As String = DGV_Cechy.Columns(_wsp).DataPropertyName.Trim.ToUpper
+                                If (DGV_Cechy.Rows(_Wiersz).Cells(_Kolumna).Value & "").ToString.Trim <> "" Then
+                                    Dim _Column_Name As String = DGV_Cechy.Columns(_Kolumna).DataPropertyName.Trim.ToUpper
 
                                     ' A feature value column takes its header from the matching
                                     ' code column of the first row that has a value. For example,
                                     ' TSD_CECHA1_WARTOSC reads TSD_CECHA1_KOD.
                                     If (InStr(_Column_Name, "Tsd_Cecha".ToUpper) > 0) And (InStr(_Column_Name, "_Wartosc".ToUpper) > 0) Then
                                         _Column_Name = _Column_Name.Replace("_Wartosc".ToUpper, "_Kod".ToUpper)
-                                        DGV_Cechy.Columns(_wsp).HeaderText = DGV_Cechy.Rows(_wsp2).Cells(_Column_Name).Value
+                                        DGV_Cechy.Columns(_Kolumna).HeaderText = DGV_Cechy.Rows(_Wiersz).Cells(_Column_Name).Value
                                     End If
 
                                     ' A column is shown only if it has a non-empty value and no
@@ -126,10 +126,10 @@ Partial Public Class Form1
 
                     End Select
                     ' _Show_Columns True means the column gets hidden.
-                    DGV_Cechy.Columns(_wsp).Visible = Not _Show_Columns
+                    DGV_Cechy.Columns(_Kolumna).Visible = Not _Show_Columns
 
 
-                    DGV_Cechy.Columns(_wsp).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    DGV_Cechy.Columns(_Kolumna).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
                 Loop
@@ -187,19 +187,19 @@ Partial Public Class Form1
 
 
     Private Sub TextBox_Filtr_DOK_POZ_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox_Filtr_DOK_POZ.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter Then
             Button_Filtruj_DOK_POZ.PerformClick()
         End If
     End Sub
 
     Private Sub TextBox_Filtr_DOK_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox_Filtr_DOK.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter Then
             Button_Filtruj_DOK.PerformClick()
         End If
     End Sub
 
     Private Sub TextBox_Filtr_Cechy_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox_Filtr_Cechy.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter Then
             Button_Filtruj_Cechy.PerformClick()
         End If
     End Sub
@@ -209,7 +209,6 @@ Partial Public Class Form1
         If DGV_Pozycje.Rows.Count > 0 Then
             If JK_Komunikat(Form_Komunikat_Module._Tlo.Domyslne, Form_Komunikat_Module._Ikona.Pytanie, "", "|Czy skasować zaznaczone pozycje ?", "Tak, skasuj", Form_Komunikat_Module._Button_Ikona.Brak, "NIE, nie kasuj", Form_Komunikat_Module._Button_Ikona.Brak, True, -1, Windows.Forms.DialogResult.OK) = Windows.Forms.DialogResult.OK Then
                 Dim _R1 As Integer
-                Dim _Row_ID As Integer
                 Dim _D_Row As DataGridViewRow
 
                 ' Walks backwards so that RemoveAt does not shift rows still to be visited.
@@ -230,7 +229,6 @@ Partial Public Class Form1
                                 End If
                             Next
 
-                            _Row_ID = DGV_Pozycje.Rows(_R1).Cells("DGV_Pozycje_RowID").Value
                             DGV_Pozycje.Rows.RemoveAt(DGV_Pozycje.Rows(_R1).Index)
                         End If
                     End If
@@ -258,8 +256,6 @@ Partial Public Class Form1
 
         If JK_Komunikat(Form_Komunikat_Module._Tlo.Niebieskie, Form_Komunikat_Module._Ikona.Pytanie, "", "||Czy przekształcić zaznaczone dokumenty?||" & _Wynik, "Tak", Form_Komunikat_Module._Button_Ikona.Brak, "Nie", Form_Komunikat_Module._Button_Ikona.Brak, True, -1, Windows.Forms.DialogResult.OK) = Windows.Forms.DialogResult.OK Then
 
-            Dim _T1 As DataTable
-            Dim _Row As DataRow
             Dim _Go As Boolean
 
             Dim _Row_Do_Dop As DataGridViewRow

@@ -43,7 +43,7 @@ Partial Public Class Form1
         ' End stops the application here, so the Rows(0) read below only runs when the configured
         ' attribute exists.
         If _Tab.Rows.Count = 0 Then
-            JK_Komunikat(, 1, "", "|Brak atrybutu o ID " & Rejestr_Odczytaj("ID atrybutu daty ważności", False).ToString().Trim & " ustawionego w konfiguracji!||Dalsza praca nie będzie możliwa!")
+            JK_Komunikat(, _Ikona.Informacja, "", "|Brak atrybutu o ID " & Rejestr_Odczytaj("ID atrybutu daty ważności", False).ToString().Trim & " ustawionego w konfiguracji!||Dalsza praca nie będzie możliwa!")
             End
         End If
 
@@ -73,7 +73,7 @@ Partial Public Class Form1
 
         ' A missing or badly typed attribute does not close the form. It only sets _Blokada.
         If _Tab.Rows.Count = 0 Then
-            JK_Komunikat(, 1, "", "|Brak atrybutu " & _Lokalizacja & " ustawionego w konfiguracji!||Dalsza praca nie będzie mozliwa!")
+            JK_Komunikat(, _Ikona.Informacja, "", "|Brak atrybutu " & _Lokalizacja & " ustawionego w konfiguracji!||Dalsza praca nie będzie mozliwa!")
             _Blokada = True
         Else
 
@@ -108,7 +108,7 @@ Partial Public Class Form1
                 _Tab_Lokalizacja = Tabela_Select("DISTINCT -1 as id, CDN.AtrybutDateTimeValue(CAST((CASE WHEN tsc_Cecha1_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha1_Wartosc WHEN tsc_Cecha2_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha2_Wartosc WHEN tsc_Cecha3_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha3_Wartosc WHEN tsc_Cecha4_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha4_Wartosc WHEN tsc_Cecha5_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha5_Wartosc WHEN tsc_Cecha6_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha6_Wartosc WHEN tsc_Cecha7_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha7_Wartosc WHEN tsc_Cecha8_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha8_Wartosc WHEN tsc_Cecha9_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha9_Wartosc WHEN tsc_Cecha10_DeAId = " & GenerujDokumenty._Lokalizacja_ID & " THEN tsc_Cecha10_Wartosc ELSE '0' END) AS int))  as wartosc", "CDN.TraSElemCechy", "", "wartosc")
                 _Lokalizacja_Format = 4
             Else
-                JK_Komunikat(, 1, "", "|Źle skonfigurowany atrybut " & _Lokalizacja & " w Optime!||Dalsza praca nie będzie możliwa!")
+                JK_Komunikat(, _Ikona.Informacja, "", "|Źle skonfigurowany atrybut " & _Lokalizacja & " w Optime!||Dalsza praca nie będzie możliwa!")
                 _Blokada = True
             End If
 
@@ -210,7 +210,7 @@ Partial Public Class Form1
     Private Sub Button_Kasuj_Pozycje_Click(sender As Object, e As EventArgs) Handles Button_Kasuj_Pozycje.Click
 
         If DGV_Pozycje.SelectedRows.Count > 0 Then
-            If JK_Komunikat(, 2, , "|Czy skasować pozycję ?", "Tak, skasuj", 5, "NIE, nie kasuj") = Windows.Forms.DialogResult.OK Then
+            If JK_Komunikat(, _Ikona.Pytanie, , "|Czy skasować pozycję ?", "Tak, skasuj", 5, "NIE, nie kasuj") = Windows.Forms.DialogResult.OK Then
                 ' With a negative document type, scanned rows have no link to a document position
                 ' and are only removed.
                 If _TypDokumentu < 0 Then
@@ -222,10 +222,10 @@ Partial Public Class Form1
                     Dim idx As Integer = DGV_Pozycje.SelectedRows(0).Cells("DGV_Pozycje_RowID").Value
                     ' Dots become commas so the text converts under a culture with a decimal
                     ' comma, e.g. "2.5" -> "2,5" -> 2.5.
-                    Dim _0 As Double = JK_Nothing(DataGridView_DOK_POZ.Rows(idx).Cells("DataGridView_DOK_POZ_SKAN").Value, 0).ToString.Trim.Replace(".", ",")
+                    Dim _Ilosc_Skan As Double = JK_Nothing(DataGridView_DOK_POZ.Rows(idx).Cells("DataGridView_DOK_POZ_SKAN").Value, 0).ToString.Trim.Replace(".", ",")
                     ' The removed quantity is taken off the position's scan total, e.g. 5 - 2 ->
                     ' "3".
-                    DataGridView_DOK_POZ.Rows(idx).Cells("DataGridView_DOK_POZ_SKAN").Value = (_0 - DGV_Pozycje.SelectedRows(0).Cells("Column2").Value).ToString()
+                    DataGridView_DOK_POZ.Rows(idx).Cells("DataGridView_DOK_POZ_SKAN").Value = (_Ilosc_Skan - DGV_Pozycje.SelectedRows(0).Cells("Column2").Value).ToString()
                     DGV_Pozycje.Rows.RemoveAt(DGV_Pozycje.SelectedRows(0).Index)
                     DGV_Pozycje.Refresh()
                 End If
