@@ -19,7 +19,7 @@ Module GenerujDokumenty
             Dim Adodb_Rec As ADODB.Recordset = JK_OPT_Sesja.CreateObject("ADODB.Recordset")
             Dim Dokumenty As CDNHlmn.DokumentyHaMag = JK_OPT_Sesja.CreateObject("CDN.DokumentyHaMag")
             Dim TRN_ID As Integer = Form1.DataGridView_DOK.SelectedRows(0).Cells("DataGridViewTextBoxColumn1").Value
-            Dim Dokument As CDNHlmn.DokumentHaMag = Dokumenty(("Trn_TrnID = " & TRN_ID))
+            Dim Dokument As CDNHlmn.DokumentHaMag = Dokumenty("Trn_TrnID = " & TRN_ID)
             Adodb_Rec.Open("select ID= " & Dokument.ID, JK_OPT_Sesja.Connection, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic, 1)
             Dim UWAGI_NAG, Wynik, TRNID As Integer
 

@@ -44,9 +44,8 @@ Public Module Module_OPT
                 _Form.TS_Srodkowy.Items.Add("", My.Resources.KONFIGURACJA_16x16)
 
 
-                Dim _Btn_Konifgurcja As New ToolStripButton
-                _Btn_Konifgurcja = _Form.TS_Srodkowy.Items(0)
-                AddHandler _Btn_Konifgurcja.Click, AddressOf JK_Licencje_Baz
+                Dim _Btn_Konfiguracja As ToolStripButton = _Form.TS_Srodkowy.Items(0)
+                AddHandler _Btn_Konfiguracja.Click, AddressOf JK_Licencje_Baz
                 _Form.TS_Srodkowy.Items(0).Name = "Konfig"
             End If
 
@@ -194,7 +193,7 @@ Public Module Module_OPT
                     Dim Moduly_OBD As Boolean = False
                     Dim Moduly_KB As Boolean = False
                     Dim Moduly_KBPlus As Boolean = False
-                    Dim Moduly_HAPLus As Boolean = False
+                    Dim Moduly_HAPlus As Boolean = False
                     For Each ModulyParam As String In SplitOptimaModuly
                         Select Case ModulyParam
                             Case "KP"
@@ -232,13 +231,13 @@ Public Module Module_OPT
                             Case "KB+"
                                 Moduly_KBPlus = True
                             Case "HA+"
-                                Moduly_HAPLus = True
+                                Moduly_HAPlus = True
                         End Select
                     Next
                     ' The arguments follow Login's parameter order, not the order of the flags
                     ' above (KHPlus follows KH, CRM comes before ANL, and CRMPlus is last). Keep
                     ' this order when adding a module.
-                    JK_OPT_Login = JK_OPT_Application.Login(_LoginOperatora, _HasloOperatora, _NazwaFirmy, Moduly_KP, Moduly_KH, Moduly_KHPlus, Moduly_ST, Moduly_FA, Moduly_HA, Moduly_PK, Moduly_PKPlus, Moduly_CRM, Moduly_ANL, Moduly_DET, Moduly_BIU, Moduly_SRW, Moduly_OBD, Moduly_KB, Moduly_KBPlus, Moduly_HAPLus, Moduly_CRMPlus)
+                    JK_OPT_Login = JK_OPT_Application.Login(_LoginOperatora, _HasloOperatora, _NazwaFirmy, Moduly_KP, Moduly_KH, Moduly_KHPlus, Moduly_ST, Moduly_FA, Moduly_HA, Moduly_PK, Moduly_PKPlus, Moduly_CRM, Moduly_ANL, Moduly_DET, Moduly_BIU, Moduly_SRW, Moduly_OBD, Moduly_KB, Moduly_KBPlus, Moduly_HAPlus, Moduly_CRMPlus)
                 Else
                     ' An empty module setting logs in with the operator's own module settings.
                     JK_OPT_Login = JK_OPT_Application.Login(_LoginOperatora, _HasloOperatora, _NazwaFirmy) ' Bez "licencja"
@@ -287,8 +286,7 @@ Public Module Module_OPT
         ' every call, so nothing of an earlier session, company or caller is carried over.
         JK_OPT_Nieokreslony = JK_OPT_Login.CreateSession().CreateObject("CDN.Kontrahenci").Item("Knt_Kod='" & "!NIEOKREŚLONY!" & "'")
 
-        Dim KNT As Object = System.Type.GetType("CDNHeal.Kontrahent")
-        KNT = JK_OPT_Nieokreslony
+        Dim KNT As Object = JK_OPT_Nieokreslony
 
         KNT.NipE = _NIP.Replace(" ", "").Replace("-", "").Trim
         ' The name is split into 50-character parts, up to 150 characters. For example, a
@@ -310,7 +308,7 @@ Public Module Module_OPT
     End Function ' JK_OPT_Uzyj_KNT_Nieokreslony
     Public Function JK_OPT_Dodaj_KNT(_czy_Nieokreslony As Boolean, _czy_Dodatkowe As Boolean, _Dodatkowe As String, _NIP As String, _Nazwa As String, _KodPocztowy As String, _Miasto As String, _Ulica As String) As Object
         ' Funkcja sprawdzi czy jest kontrahent z danym numerem NIP jeżeli go nie ma , to dopisze
-        Dim KNT As Object = System.Type.GetType("CDNHeal.Kontrahent")
+        Dim KNT As Object
 
         ' The caller can force the catch-all customer, skipping tax-number handling entirely.
         If _czy_Nieokreslony Then
